@@ -264,7 +264,7 @@ Partial Public Class Form1
                     Application.DoEvents()
             End Select
         ElseIf Result_save = 1 Or start_close = 0 Then
-            If comP IsNot Nothing Then
+            If comP IsNot Nothing AndAlso comP.IsOpen Then
                 ' The stop frame goes out before the port is closed. The block after this If sends
                 ' the same six bytes.
                 sendStr(0) = &HA                                       ' ALL CLOSING COMUNICATION
