@@ -87,11 +87,9 @@ Public Class JobTests
     Public Sub Lamp_ButtonsAlternate()
         Using rig As New Rig()
             rig.NewSetup()
-            rig.AssertFrames("Button21", "0,2,0,0,2,0")
+            rig.AssertFrames("Button21", "0,2,0,0,2,0", "Button22", "0,2,0,0,1,0", "Button21", "0,2,0,0,2,0")
             Assert.False(rig.Find(Of Button)("Button21").Enabled)
-            rig.AssertFrames("Button22", "0,2,0,0,1,0")
-            Assert.False(rig.Find(Of Button)("Button22").Enabled)
-            Assert.True(rig.Find(Of Button)("Button21").Enabled)
+            Assert.True(rig.Find(Of Button)("Button22").Enabled)
         End Using
     End Sub
 
