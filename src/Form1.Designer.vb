@@ -831,7 +831,6 @@ Partial Class Form1
 
     End Sub
 
-
     Friend WithEvents Label3 As Label
     Friend WithEvents Label2 As Label
     Friend WithEvents Label1 As Label
