@@ -68,8 +68,8 @@ Public Class Rig
         End While
     End Sub
 
-    ' Queues the answers to the next dialogs: a button's caption for a message box, the text to
-    ' type and confirm for an input box, or Nothing to cancel an input box.
+    ' Queues the answers to the next dialogs: a button's caption for a message box, or the text to
+    ' type and confirm for an input box.
     Public Sub Answer(ParamArray texts As String())
         For Each reply In texts
             answers.Enqueue(reply)
@@ -88,7 +88,7 @@ Public Class Rig
             Dim reply = If(answers.Count > 0, answers.Dequeue(), "Cancel")
             If textBox IsNot Nothing Then
                 textBox.Text = reply
-                reply = If(reply Is Nothing, "Cancel", "OK")
+                reply = "OK"
             End If
             Dim target = buttons.FirstOrDefault(Function(b) b.Text = reply)
             If target Is Nothing Then target = buttons.Last()
