@@ -200,9 +200,10 @@ Partial Public Class Form1
                     ' fired by setting Checked, sends its frame.
                     obj_change_ok = 1
 
-                    ' OpenText throws FileNotFoundException if nothing has been saved under this
-                    ' title yet. A file shorter than 18 lines gives Nothing for the missing
-                    ' entries.
+                    ' With nothing saved under this title there is nothing to restore, and closing
+                    ' goes on to the stop frame. A file shorter than 18 lines gives Nothing for the
+                    ' missing entries.
+                    If Not File.Exists(oldtitle + ".txt") Then Exit Select
                     Using reader As StreamReader = File.OpenText(oldtitle + ".txt")
                         For i = 0 To 17
                             reading_string.Add(reader.ReadLine())
@@ -795,11 +796,14 @@ Partial Public Class Form1
                 Do
                     Application.DoEvents()
                 Loop Until comP.BytesToWrite = 0
-                ' There is no timeout: the form stays disabled until at least one byte arrives
-                ' from the controller.
+                ' The form stays disabled until at least one byte arrives from the controller, or
+                ' for a minute at most. ok is cleared first, so that when nothing arrives no earlier
+                ' reply is taken for the origin.
+                ok = 0
+                Dim asked As Date = Date.Now
                 Do
                     Application.DoEvents()
-                Loop Until comP.BytesToRead > 0
+                Loop Until comP.BytesToRead > 0 Or (Date.Now - asked).TotalSeconds > 60
                 ' Drains everything received, and the 2 ms pause gives following bytes time to
                 ' arrive. ok keeps only the last byte read, and only that byte is compared.
                 While (comP.BytesToRead > 0)
@@ -807,8 +811,8 @@ Partial Public Class Form1
                     System.Threading.Thread.Sleep(2)
                     Application.DoEvents()
                 End While
-                ' The confirmation shows only when that last byte is &H48. Any other final byte
-                ' re-enables the form without a message.
+                ' The confirmation shows only when that last byte is &H48. Any other final byte, or
+                ' none, re-enables the form without a message.
                 If (ok = &H48) Then
                     MessageBox.Show("Origin reached.", "WARNING", MessageBoxButtons.OK)
                 End If

@@ -217,10 +217,12 @@ Partial Public Class Form1
             Do
                 Application.DoEvents()
             Loop Until comP.BytesToWrite = 0
-            ' ReadTimeout does not bound this poll; it waits until at least one byte arrives.
+            ' Waits for at least one byte, or for ReadTimeout to pass with none; ok then keeps its
+            ' value and neither message below shows.
+            Dim asked As Date = Date.Now
             Do
                 Application.DoEvents()
-            Loop Until comP.BytesToRead > 0
+            Loop Until comP.BytesToRead > 0 Or (Date.Now - asked).TotalMilliseconds > comP.ReadTimeout
             ' Drains every waiting byte, so ok keeps only the last one. The 2 ms sleep gives
             ' trailing bytes time to arrive before BytesToRead is checked again.
             While comP.BytesToRead > 0
@@ -231,10 +233,11 @@ Partial Public Class Form1
             If (ok = 27) Then
                 MessageBox.Show("Performing initialization, please wait...", "WARNING", MessageBoxButtons.OK)
             End If
-            ' Second reply: the code waits for another byte before checking for 72.
+            ' Second reply: only after a 27 does the code wait for another byte before checking for
+            ' 72. When 27 and 72 arrive together, the drain above has already left 72 in ok.
             Do
                 Application.DoEvents()
-            Loop Until comP.BytesToRead > 0
+            Loop Until comP.BytesToRead > 0 Or ok <> 27
             While comP.BytesToRead > 0
                 ok = comP.ReadByte()
                 Thread.Sleep(2)
@@ -246,6 +249,8 @@ Partial Public Class Form1
             obj_tot = 6
             oldmsg = MsgBox("Do you want to set a new microscope configuration? (If you click Cancel, the application will quit).",
             vbYesNoCancel, "New Set Up?")
+            ' With no setup saved yet there is nothing to load, so No makes a new one as Yes does.
+            If oldmsg = MsgBoxResult.No AndAlso Not File.Exists("Last.txt") Then oldmsg = MsgBoxResult.Yes
             Select Case oldmsg
                 ' Closes the port and form before flagradio is set, so no radio command can
                 ' follow.
@@ -402,7 +407,6 @@ Partial Public Class Form1
                     ' The list is reused across calls, so it must be emptied before the 18 lines
                     ' are added.
                     reading_string.Clear()
-                    ' Throws FileNotFoundException if no setup has been saved yet.
                     Using myreader As StreamReader = File.OpenText(oldtitle + ".txt")
                         For i = 0 To 17
                             reading_string.Add(myreader.ReadLine())

@@ -160,7 +160,8 @@ Partial Public Class Form1
         oldtitle = "Last"
 
         reading_string.Clear()
-        ' Throws if Last.txt is not in the working directory.
+        ' With no Last.txt in the working directory there is nothing to load.
+        If Not File.Exists(Me.oldtitle & ".txt") Then Exit Sub
         Using sr = File.OpenText(Me.oldtitle & ".txt")
 
             i = 0

@@ -825,23 +825,6 @@ Partial Public Class Form1
         Button35.BackColor = Color.LightSkyBlue
 
 
-        sendStr(0) = 20
-        sendStr(1) = 4
-        sendStr(2) = 0
-        sendStr(3) = 0
-        sendStr(4) = 0
-        sendStr(5) = 0
-
-        Dim tmpe = 3
-        tmpe = Convert.ToByte(tmpe)
-
-        Me.comP.Write(tmpe)
-
-        Do
-            Application.DoEvents()
-        Loop While Not comP.BytesToWrite = 0  'Wait until characters are written
-
-
     End Sub
 
     ''' <summary>

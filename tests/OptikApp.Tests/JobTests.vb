@@ -101,6 +101,12 @@ Public Class JobTests
             Assert.Equal("0,2,0,0,0,1", rig.Take())
             Assert.Equal("Origin reached.", rig.Shown.Last())
             Assert.True(rig.Form.Enabled)
+            ' With no reply the wait ends after a minute, and the handshake's 72 is not taken for
+            ' the origin.
+            rig.ResetReply = {}
+            rig.Click("Button25", "Yes")
+            Assert.Equal("Are you sure to reset the current postion to the origin?", rig.Shown.Last())
+            Assert.True(rig.Form.Enabled)
         End Using
     End Sub
 
@@ -204,7 +210,7 @@ Public Class JobTests
     Public Sub FilterCubes_MarkAndNameTheChosenCube()
         Using rig As New Rig()
             rig.NewSetup()
-            rig.AssertFrames("Button33", "20,2,0,0,0,0")
+            rig.AssertFrames("Button34", "20,3,0,0,0,0", "Button33", "20,2,0,0,0,0")
             Dim cube = rig.Find(Of Button)("Button33")
             Assert.False(cube.Enabled)
             Assert.Equal(Drawing.Color.LightSteelBlue, cube.BackColor)

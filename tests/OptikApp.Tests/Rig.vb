@@ -21,6 +21,11 @@ Public Class Rig
     Private ReadOnly answered As New List(Of Form)
     Private WithEvents Dialogs As New System.Windows.Forms.Timer With {.Interval = 30}
     Private stopping As Boolean
+    Private clicking As Stopwatch
+    ' What the device answers to the handshake, one reply after another with a pause between, and
+    ' to the reset frame. A test may change them before the click that needs them.
+    Public Handshake As Byte()() = {New Byte() {27}, New Byte() {72}}
+    Public ResetReply As Byte() = {72}
 
     Public Sub New(Optional lastTxt As String() = Nothing)
         Directory.CreateDirectory(Folder)
@@ -43,8 +48,8 @@ Public Class Rig
         Form.Show()
     End Sub
 
-    ' The device's side: keeps every byte it receives, and answers the handshake (six 48s) with 27
-    ' and, after a pause, 72, and the reset frame 0,2,0,0,0,1 with 72.
+    ' The device's side: keeps every byte it receives, and answers the handshake (six 48s) and the
+    ' reset frame 0,2,0,0,0,1.
     Private Sub PlayDevice()
         Dim last As New List(Of Byte)
         While Not stopping
@@ -57,11 +62,12 @@ Public Class Rig
                 If last.Count > 6 Then last.RemoveAt(0)
                 Dim frame = String.Join(",", last)
                 If frame = "48,48,48,48,48,48" Then
-                    device.Write({27}, 0, 1)
-                    Thread.Sleep(300)
-                    device.Write({72}, 0, 1)
+                    For Each reply In Handshake
+                        device.Write(reply, 0, reply.Length)
+                        Thread.Sleep(300)
+                    Next
                 ElseIf frame = "0,2,0,0,0,1" Then
-                    device.Write({72}, 0, 1)
+                    device.Write(ResetReply, 0, ResetReply.Length)
                 End If
             Catch ex As TimeoutException
             End Try
@@ -77,6 +83,11 @@ Public Class Rig
     End Sub
 
     Private Sub Dialogs_Tick(sender As Object, e As EventArgs) Handles Dialogs.Tick
+        ' A click that waits for the device ends within 90 s, or the test fails.
+        If clicking IsNot Nothing AndAlso clicking.Elapsed.TotalSeconds > 90 Then
+            clicking = Nothing
+            Throw New TimeoutException("The click still waits after 90 s.")
+        End If
         For Each dialog As Form In Application.OpenForms
             If Not dialog.Modal OrElse answered.Contains(dialog) Then Continue For
             answered.Add(dialog)
@@ -106,6 +117,7 @@ Public Class Rig
     Public Sub Click(name As String, ParamArray replies As String())
         Answer(replies)
         Dim target = Find(Of Control)(name)
+        clicking = Stopwatch.StartNew()
         If TypeOf target Is CheckBox Then
             DirectCast(target, CheckBox).Checked = Not DirectCast(target, CheckBox).Checked
         ElseIf TypeOf target Is RadioButton Then
@@ -113,6 +125,7 @@ Public Class Rig
         Else
             DirectCast(target, Button).PerformClick()
         End If
+        clicking = Nothing
     End Sub
 
     ' Picks the cable's port and connects; the replies answer "New Set Up?" and what follows it.

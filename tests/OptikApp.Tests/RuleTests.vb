@@ -12,6 +12,40 @@ Public Class RuleTests
     End Sub
 
     <Fact>
+    Public Sub Connect_HandshakeRepliesTogetherOrNone_StillFinishTheSetup()
+        ' 27 and 72 in one piece: the first drain ends on 72, so no second reply is awaited.
+        Using rig As New Rig() With {.Handshake = {New Byte() {27, 72}}}
+            rig.Find(Of ListBox)("ListBox1").SelectedItem = Rig.PortName
+            rig.Click("Button29", "OK", "Yes", "OK", "A", "B", "C", "D", "E", "F")
+            Assert.Equal("Initialization ended.", rig.Shown(1))
+            Assert.Equal("48,48,48,48,48,48,30,30,30,30,30,30", rig.Take())
+        End Using
+        ' No reply: the wait ends after ReadTimeout, no message shows and the setup goes on.
+        Using rig As New Rig() With {.Handshake = {}}
+            rig.Find(Of ListBox)("ListBox1").SelectedItem = Rig.PortName
+            rig.Click("Button29", "Yes", "OK", "A", "B", "C", "D", "E", "F")
+            Assert.StartsWith("Do you want to set a new microscope configuration?", rig.Shown(1))
+            Assert.Equal("48,48,48,48,48,48,30,30,30,30,30,30", rig.Take())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub NoSavedSetup_NoMakesANewOneAndLoadOrRestoreSkipTheFile()
+        Using rig As New Rig()
+            rig.Connect("No", "OK", "A", "B", "C", "D", "E", "F")
+            Assert.Equal("48,48,48,48,48,48,30,30,30,30,30,30", rig.Take())
+            Assert.Equal("A", rig.LastTxt()(6))
+            File.Delete(Path.Combine(rig.Folder, "Last.txt"))
+            rig.Click("Button23")
+            Assert.Equal("", rig.Take())
+            rig.Answer("No")
+            rig.Form.Close()
+            Assert.Equal("10,2,0,0,0,0", rig.Take())
+            Assert.True(rig.Form.IsDisposed)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub NewSetup_BlankPositionNameAsksAgain()
         Using rig As New Rig()
             rig.Connect("Yes", "OK", "", "OK", "A", "B", "C", "D", "E", "F")
