@@ -40,8 +40,8 @@ Partial Public Class Form1
                     ' the checked source. Then come the six captions in RadioButton1 to
                     ' RadioButton6 order, then Light_offset(0) to Light_offset(5). With
                     ' RadioButton3 checked the first six lines are 3, 4, 5, 6, 1, 2. If no radio
-                    ' button is checked, the list stays empty and the write loop below throws
-                    ' ArgumentOutOfRangeException.
+                    ' button is checked, the list stays empty and the file is left as it is: no
+                    ' name or offset can have changed since the setup was loaded.
                     If RadioButton1.Checked = True Then
                         reading_string.Add(CStr(1))
                         reading_string.Add(CStr(2))
@@ -177,6 +177,7 @@ Partial Public Class Form1
                     ' File.Delete does not throw when the file is absent, so the first save also
                     ' works. The name is relative and is resolved against the process's current
                     ' directory.
+                    If reading_string.Count = 0 Then Exit Select
                     File.Delete(oldtitle + ".txt")
 
                     'writing all the settings/name of the setup

@@ -16,7 +16,7 @@ Partial Public Class Form1
             ' On load, only the first number is used, to pick the checked objective. The six
             ' numbers run from the checked one upward and wrap after 6, so with RadioButton3
             ' checked the file starts 3, 4, 5, 6, 1, 2. If none of RadioButton1 to RadioButton6 is
-            ' checked, the list stays empty and the write loop fails on its first index.
+            ' checked, the list stays empty and the file is left as it is.
             If RadioButton1.Checked = True Then
                 reading_string.Add(1)
                 reading_string.Add(2)
@@ -137,6 +137,7 @@ Partial Public Class Form1
             End If
             ' The file name is relative, so it resolves against the current working directory.
             ' File.Delete does not throw when the file is absent.
+            If reading_string.Count = 0 Then Exit Sub
             File.Delete(Me.oldtitle & ".txt")
             Using sw = My.Computer.FileSystem.OpenTextFileWriter(Me.oldtitle & ".txt", False)
                 i = 0

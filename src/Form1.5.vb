@@ -265,17 +265,17 @@ Partial Public Class Form1
             reading_string.Add(Light_offset(5))
         End If
 
-        ' save into the file
+        ' save into the file; with no position checked nothing was stored, and the file is left
+        ' as it is.
+        If reading_string.Count = 0 Then Exit Sub
         File.Delete(oldtitle & ".txt")
         ' The path is relative, so it resolves against the current directory. File.Delete does not
         ' fail when the file is missing, and opening with append False would also overwrite it.
         Using write As StreamWriter = My.Computer.FileSystem.OpenTextFileWriter(oldtitle & ".txt", False)
 
 
-            ' The loop expects exactly 18 entries. If no position is checked, the list is empty
-            ' and reading_string(0) throws ArgumentOutOfRangeException. By then the file has
-            ' already been deleted and reopened, so it is left empty. The loop counter is the
-            ' form's Byte field i, so it holds 18 afterwards.
+            ' The loop expects exactly 18 entries. The loop counter is the form's Byte field i, so
+            ' it holds 18 afterwards.
             For i = 0 To 17
                 write.WriteLine(Convert.ToString(reading_string(i)))
             Next

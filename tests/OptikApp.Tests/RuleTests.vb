@@ -30,6 +30,22 @@ Public Class RuleTests
     End Sub
 
     <Fact>
+    Public Sub SavedSetup_SavingBeforeAPositionIsChecked_KeepsLastTxt()
+        Dim saved = {"3", "4", "5", "6", "1", "2", "A", "B", "C", "D", "E", "F", "0", "0", "12", "0", "0", "0"}
+        Using rig As New Rig(saved)
+            rig.Connect("No", "OK", "OK")
+            rig.Take()
+            rig.Click("Button24", "Yes")
+            rig.Click("Button26")
+            rig.Answer("Yes")
+            rig.Form.Close()
+            Assert.Equal("10,2,0,0,0,0", rig.Take())
+            Assert.True(rig.Form.IsDisposed)
+            Assert.Equal(saved, rig.LastTxt())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub NoSavedSetup_NoMakesANewOneAndLoadOrRestoreSkipTheFile()
         Using rig As New Rig()
             rig.Connect("No", "OK", "A", "B", "C", "D", "E", "F")
