@@ -62,9 +62,9 @@ Public Class Rig
                 If last.Count > 6 Then last.RemoveAt(0)
                 Dim frame = String.Join(",", last)
                 If frame = "48,48,48,48,48,48" Then
-                    For Each reply In Handshake
-                        device.Write(reply, 0, reply.Length)
-                        Thread.Sleep(300)
+                    For i = 0 To Handshake.Length - 1
+                        If i > 0 Then Thread.Sleep(300)
+                        device.Write(Handshake(i), 0, Handshake(i).Length)
                     Next
                 ElseIf frame = "0,2,0,0,0,1" Then
                     device.Write(ResetReply, 0, ResetReply.Length)
