@@ -419,12 +419,12 @@ Partial Public Class Form1
                         ' throws OverflowException.
                         obj_pos(i) = Convert.ToByte(reading_string(i))
                     Next
-                    obj_names(0) = Convert.ToString(reading_string(6))
-                    obj_names(1) = Convert.ToString(reading_string(7))
-                    obj_names(2) = Convert.ToString(reading_string(8))
-                    obj_names(3) = Convert.ToString(reading_string(9))
-                    obj_names(4) = Convert.ToString(reading_string(10))
-                    obj_names(5) = Convert.ToString(reading_string(11))
+                    obj_names(0) = reading_string(6)
+                    obj_names(1) = reading_string(7)
+                    obj_names(2) = reading_string(8)
+                    obj_names(3) = reading_string(9)
+                    obj_names(4) = reading_string(10)
+                    obj_names(5) = reading_string(11)
                     For i = 12 To 17
                         Light_offset(i - 12) = Convert.ToByte(reading_string(i))
                     Next
@@ -476,12 +476,12 @@ Partial Public Class Form1
 
 
             If load_yes = 1 Then
-                RadioButton1.Text = Convert.ToString(obj_names(0))
-                RadioButton2.Text = Convert.ToString(obj_names(1))
-                RadioButton3.Text = Convert.ToString(obj_names(2))
-                RadioButton4.Text = Convert.ToString(obj_names(3))
-                RadioButton5.Text = Convert.ToString(obj_names(4))
-                RadioButton6.Text = Convert.ToString(obj_names(5))
+                RadioButton1.Text = obj_names(0)
+                RadioButton2.Text = obj_names(1)
+                RadioButton3.Text = obj_names(2)
+                RadioButton4.Text = obj_names(3)
+                RadioButton5.Text = obj_names(4)
+                RadioButton6.Text = obj_names(5)
                 ' SerialPort.Write has no single-Byte overload, so this resolves to Write(String)
                 ' and sends the number as decimal text. For example, position 2 sends the
                 ' character "2".
@@ -497,7 +497,7 @@ Partial Public Class Form1
                 If obj_pos(0) = 2 Then
                     display_obj = RadioButton2.Text
                     If Light_offset(1) <> 0 Then
-                        comP.Write(Convert.ToByte(Light_offset(1)))
+                        comP.Write(Light_offset(1))
                         Do
                             Application.DoEvents()
                         Loop Until comP.BytesToWrite = 0
@@ -513,7 +513,7 @@ Partial Public Class Form1
                 ElseIf obj_pos(0) = 3 Then
                     display_obj = RadioButton3.Text
                     If Light_offset(2) <> 0 Then
-                        comP.Write(Convert.ToByte(Light_offset(2)))
+                        comP.Write(Light_offset(2))
                         Do
                             Application.DoEvents()
                         Loop Until comP.BytesToWrite = 0
@@ -526,7 +526,7 @@ Partial Public Class Form1
                 ElseIf obj_pos(0) = 4 Then
                     display_obj = RadioButton4.Text
                     If Light_offset(3) <> 0 Then
-                        comP.Write(Convert.ToByte(Light_offset(3)))
+                        comP.Write(Light_offset(3))
                         Do
                             Application.DoEvents()
                         Loop Until comP.BytesToWrite = 0
@@ -539,7 +539,7 @@ Partial Public Class Form1
                 ElseIf obj_pos(0) = 5 Then
                     display_obj = RadioButton5.Text
                     If Light_offset(4) <> 0 Then
-                        comP.Write(Convert.ToByte(Light_offset(4)))
+                        comP.Write(Light_offset(4))
                         Do
                             Application.DoEvents()
                         Loop Until comP.BytesToWrite = 0
@@ -552,7 +552,7 @@ Partial Public Class Form1
                 ElseIf obj_pos(0) = 6 Then
                     display_obj = RadioButton6.Text
                     If Light_offset(5) <> 0 Then
-                        comP.Write(Convert.ToByte(Light_offset(5)))
+                        comP.Write(Light_offset(5))
                         Do
                             Application.DoEvents()
                         Loop Until comP.BytesToWrite = 0
@@ -565,7 +565,7 @@ Partial Public Class Form1
                 ElseIf obj_pos(0) = 1 Then
                     display_obj = RadioButton1.Text
                     If Light_offset(0) <> 0 Then
-                        comP.Write(Convert.ToByte(Light_offset(0)))
+                        comP.Write(Light_offset(0))
                         Do
                             Application.DoEvents()
                         Loop Until comP.BytesToWrite = 0

@@ -52,12 +52,12 @@ Partial Public Class Form1
 
                         ' A caption containing a line break would be split over two lines and
                         ' shift every later line of the file.
-                        reading_string.Add(Convert.ToString(RadioButton1.Text))
-                        reading_string.Add(Convert.ToString(RadioButton2.Text))
-                        reading_string.Add(Convert.ToString(RadioButton3.Text))
-                        reading_string.Add(Convert.ToString(RadioButton4.Text))
-                        reading_string.Add(Convert.ToString(RadioButton5.Text))
-                        reading_string.Add(Convert.ToString(RadioButton6.Text))
+                        reading_string.Add(RadioButton1.Text)
+                        reading_string.Add(RadioButton2.Text)
+                        reading_string.Add(RadioButton3.Text)
+                        reading_string.Add(RadioButton4.Text)
+                        reading_string.Add(RadioButton5.Text)
+                        reading_string.Add(RadioButton6.Text)
 
                         ' Written as decimal text, so an offset of 12 becomes the line "12".
                         ' Light_offset must hold at least six entries.
@@ -75,12 +75,12 @@ Partial Public Class Form1
                         reading_string.Add(CStr(6))
                         reading_string.Add(CStr(1))
 
-                        reading_string.Add(Convert.ToString(RadioButton1.Text))
-                        reading_string.Add(Convert.ToString(RadioButton2.Text))
-                        reading_string.Add(Convert.ToString(RadioButton3.Text))
-                        reading_string.Add(Convert.ToString(RadioButton4.Text))
-                        reading_string.Add(Convert.ToString(RadioButton5.Text))
-                        reading_string.Add(Convert.ToString(RadioButton6.Text))
+                        reading_string.Add(RadioButton1.Text)
+                        reading_string.Add(RadioButton2.Text)
+                        reading_string.Add(RadioButton3.Text)
+                        reading_string.Add(RadioButton4.Text)
+                        reading_string.Add(RadioButton5.Text)
+                        reading_string.Add(RadioButton6.Text)
 
                         reading_string.Add(CStr(Light_offset(0)))
                         reading_string.Add(CStr(Light_offset(1)))
@@ -96,12 +96,12 @@ Partial Public Class Form1
                         reading_string.Add(CStr(1))
                         reading_string.Add(CStr(2))
 
-                        reading_string.Add(Convert.ToString(RadioButton1.Text))
-                        reading_string.Add(Convert.ToString(RadioButton2.Text))
-                        reading_string.Add(Convert.ToString(RadioButton3.Text))
-                        reading_string.Add(Convert.ToString(RadioButton4.Text))
-                        reading_string.Add(Convert.ToString(RadioButton5.Text))
-                        reading_string.Add(Convert.ToString(RadioButton6.Text))
+                        reading_string.Add(RadioButton1.Text)
+                        reading_string.Add(RadioButton2.Text)
+                        reading_string.Add(RadioButton3.Text)
+                        reading_string.Add(RadioButton4.Text)
+                        reading_string.Add(RadioButton5.Text)
+                        reading_string.Add(RadioButton6.Text)
 
                         reading_string.Add(CStr(Light_offset(0)))
                         reading_string.Add(CStr(Light_offset(1)))
@@ -117,12 +117,12 @@ Partial Public Class Form1
                         reading_string.Add(CStr(2))
                         reading_string.Add(CStr(3))
 
-                        reading_string.Add(Convert.ToString(RadioButton1.Text))
-                        reading_string.Add(Convert.ToString(RadioButton2.Text))
-                        reading_string.Add(Convert.ToString(RadioButton3.Text))
-                        reading_string.Add(Convert.ToString(RadioButton4.Text))
-                        reading_string.Add(Convert.ToString(RadioButton5.Text))
-                        reading_string.Add(Convert.ToString(RadioButton6.Text))
+                        reading_string.Add(RadioButton1.Text)
+                        reading_string.Add(RadioButton2.Text)
+                        reading_string.Add(RadioButton3.Text)
+                        reading_string.Add(RadioButton4.Text)
+                        reading_string.Add(RadioButton5.Text)
+                        reading_string.Add(RadioButton6.Text)
 
                         reading_string.Add(CStr(Light_offset(0)))
                         reading_string.Add(CStr(Light_offset(1)))
@@ -138,12 +138,12 @@ Partial Public Class Form1
                         reading_string.Add(CStr(3))
                         reading_string.Add(CStr(4))
 
-                        reading_string.Add(Convert.ToString(RadioButton1.Text))
-                        reading_string.Add(Convert.ToString(RadioButton2.Text))
-                        reading_string.Add(Convert.ToString(RadioButton3.Text))
-                        reading_string.Add(Convert.ToString(RadioButton4.Text))
-                        reading_string.Add(Convert.ToString(RadioButton5.Text))
-                        reading_string.Add(Convert.ToString(RadioButton6.Text))
+                        reading_string.Add(RadioButton1.Text)
+                        reading_string.Add(RadioButton2.Text)
+                        reading_string.Add(RadioButton3.Text)
+                        reading_string.Add(RadioButton4.Text)
+                        reading_string.Add(RadioButton5.Text)
+                        reading_string.Add(RadioButton6.Text)
 
                         reading_string.Add(CStr(Light_offset(0)))
                         reading_string.Add(CStr(Light_offset(1)))
@@ -159,12 +159,12 @@ Partial Public Class Form1
                         reading_string.Add(CStr(4))
                         reading_string.Add(CStr(5))
 
-                        reading_string.Add(Convert.ToString(RadioButton1.Text))
-                        reading_string.Add(Convert.ToString(RadioButton2.Text))
-                        reading_string.Add(Convert.ToString(RadioButton3.Text))
-                        reading_string.Add(Convert.ToString(RadioButton4.Text))
-                        reading_string.Add(Convert.ToString(RadioButton5.Text))
-                        reading_string.Add(Convert.ToString(RadioButton6.Text))
+                        reading_string.Add(RadioButton1.Text)
+                        reading_string.Add(RadioButton2.Text)
+                        reading_string.Add(RadioButton3.Text)
+                        reading_string.Add(RadioButton4.Text)
+                        reading_string.Add(RadioButton5.Text)
+                        reading_string.Add(RadioButton6.Text)
 
                         reading_string.Add(CStr(Light_offset(0)))
                         reading_string.Add(CStr(Light_offset(1)))
@@ -186,7 +186,7 @@ Partial Public Class Form1
                         ' order. Adding or moving a field means changing both loops and the index
                         ' used on restore.
                         For i = 0 To 17
-                            writer.WriteLine(Convert.ToString(reading_string(i)))
+                            writer.WriteLine(reading_string(i))
                         Next
                         writer.Close()
                     End Using

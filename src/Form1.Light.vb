@@ -155,12 +155,12 @@ Partial Public Class Form1
             reading_string.Add(6)
             ' Unlike the first six lines, the six labels and the six levels always go in fixed
             ' order, position 1 to 6, whatever position is checked.
-            reading_string.Add(Convert.ToString(RadioButton1.Text))
-            reading_string.Add(Convert.ToString(RadioButton2.Text))
-            reading_string.Add(Convert.ToString(RadioButton3.Text))
-            reading_string.Add(Convert.ToString(RadioButton4.Text))
-            reading_string.Add(Convert.ToString(RadioButton5.Text))
-            reading_string.Add(Convert.ToString(RadioButton6.Text))
+            reading_string.Add(RadioButton1.Text)
+            reading_string.Add(RadioButton2.Text)
+            reading_string.Add(RadioButton3.Text)
+            reading_string.Add(RadioButton4.Text)
+            reading_string.Add(RadioButton5.Text)
+            reading_string.Add(RadioButton6.Text)
             reading_string.Add(Light_offset(0))
             reading_string.Add(Light_offset(1))
             reading_string.Add(Light_offset(2))
@@ -174,12 +174,12 @@ Partial Public Class Form1
             reading_string.Add(5)
             reading_string.Add(6)
             reading_string.Add(1)
-            reading_string.Add(Convert.ToString(RadioButton1.Text))
-            reading_string.Add(Convert.ToString(RadioButton2.Text))
-            reading_string.Add(Convert.ToString(RadioButton3.Text))
-            reading_string.Add(Convert.ToString(RadioButton4.Text))
-            reading_string.Add(Convert.ToString(RadioButton5.Text))
-            reading_string.Add(Convert.ToString(RadioButton6.Text))
+            reading_string.Add(RadioButton1.Text)
+            reading_string.Add(RadioButton2.Text)
+            reading_string.Add(RadioButton3.Text)
+            reading_string.Add(RadioButton4.Text)
+            reading_string.Add(RadioButton5.Text)
+            reading_string.Add(RadioButton6.Text)
             reading_string.Add(Light_offset(0))
             reading_string.Add(Light_offset(1))
             reading_string.Add(Light_offset(2))
@@ -193,12 +193,12 @@ Partial Public Class Form1
             reading_string.Add(6)
             reading_string.Add(1)
             reading_string.Add(2)
-            reading_string.Add(Convert.ToString(RadioButton1.Text))
-            reading_string.Add(Convert.ToString(RadioButton2.Text))
-            reading_string.Add(Convert.ToString(RadioButton3.Text))
-            reading_string.Add(Convert.ToString(RadioButton4.Text))
-            reading_string.Add(Convert.ToString(RadioButton5.Text))
-            reading_string.Add(Convert.ToString(RadioButton6.Text))
+            reading_string.Add(RadioButton1.Text)
+            reading_string.Add(RadioButton2.Text)
+            reading_string.Add(RadioButton3.Text)
+            reading_string.Add(RadioButton4.Text)
+            reading_string.Add(RadioButton5.Text)
+            reading_string.Add(RadioButton6.Text)
             reading_string.Add(Light_offset(0))
             reading_string.Add(Light_offset(1))
             reading_string.Add(Light_offset(2))
@@ -213,12 +213,12 @@ Partial Public Class Form1
             reading_string.Add(2)
             reading_string.Add(3)
 
-            reading_string.Add(Convert.ToString(RadioButton1.Text))
-            reading_string.Add(Convert.ToString(RadioButton2.Text))
-            reading_string.Add(Convert.ToString(RadioButton3.Text))
-            reading_string.Add(Convert.ToString(RadioButton4.Text))
-            reading_string.Add(Convert.ToString(RadioButton5.Text))
-            reading_string.Add(Convert.ToString(RadioButton6.Text))
+            reading_string.Add(RadioButton1.Text)
+            reading_string.Add(RadioButton2.Text)
+            reading_string.Add(RadioButton3.Text)
+            reading_string.Add(RadioButton4.Text)
+            reading_string.Add(RadioButton5.Text)
+            reading_string.Add(RadioButton6.Text)
             reading_string.Add(Light_offset(0))
             reading_string.Add(Light_offset(1))
             reading_string.Add(Light_offset(2))
@@ -232,12 +232,12 @@ Partial Public Class Form1
             reading_string.Add(2)
             reading_string.Add(3)
             reading_string.Add(4)
-            reading_string.Add(Convert.ToString(RadioButton1.Text))
-            reading_string.Add(Convert.ToString(RadioButton2.Text))
-            reading_string.Add(Convert.ToString(RadioButton3.Text))
-            reading_string.Add(Convert.ToString(RadioButton4.Text))
-            reading_string.Add(Convert.ToString(RadioButton5.Text))
-            reading_string.Add(Convert.ToString(RadioButton6.Text))
+            reading_string.Add(RadioButton1.Text)
+            reading_string.Add(RadioButton2.Text)
+            reading_string.Add(RadioButton3.Text)
+            reading_string.Add(RadioButton4.Text)
+            reading_string.Add(RadioButton5.Text)
+            reading_string.Add(RadioButton6.Text)
             reading_string.Add(Light_offset(0))
             reading_string.Add(Light_offset(1))
             reading_string.Add(Light_offset(2))
@@ -251,12 +251,12 @@ Partial Public Class Form1
             reading_string.Add(3)
             reading_string.Add(4)
             reading_string.Add(5)
-            reading_string.Add(Convert.ToString(RadioButton1.Text))
-            reading_string.Add(Convert.ToString(RadioButton2.Text))
-            reading_string.Add(Convert.ToString(RadioButton3.Text))
-            reading_string.Add(Convert.ToString(RadioButton4.Text))
-            reading_string.Add(Convert.ToString(RadioButton5.Text))
-            reading_string.Add(Convert.ToString(RadioButton6.Text))
+            reading_string.Add(RadioButton1.Text)
+            reading_string.Add(RadioButton2.Text)
+            reading_string.Add(RadioButton3.Text)
+            reading_string.Add(RadioButton4.Text)
+            reading_string.Add(RadioButton5.Text)
+            reading_string.Add(RadioButton6.Text)
             reading_string.Add(Light_offset(0))
             reading_string.Add(Light_offset(1))
             reading_string.Add(Light_offset(2))
@@ -277,7 +277,7 @@ Partial Public Class Form1
             ' The loop expects exactly 18 entries. The loop counter is the form's Byte field i, so
             ' it holds 18 afterwards.
             For i = 0 To 17
-                write.WriteLine(Convert.ToString(reading_string(i)))
+                write.WriteLine(reading_string(i))
             Next
             write.Close()
         End Using
@@ -502,7 +502,7 @@ Partial Public Class Form1
             ' For example, RadioButton13 with RadioButton9 gives 65, which goes out as 67. The sum
             ' is an Integer that is narrowed back into the Byte element, which is well in range
             ' for the table's maximum of 102.
-            sendStr(1) = Convert.ToByte(temp) + 2
+            sendStr(1) = temp + 2
             sendStr(2) = 0
             sendStr(3) = 0
             ' Byte 4 is 0 in manual mode, against 3 in the automatic branch. This is the only byte
@@ -649,7 +649,7 @@ Partial Public Class Form1
             ' Command byte 9 here, against 12 in Button28. The level encoding is the same: table
             ' value + 2, with bytes 2 to 5 all 0.
             sendStr(0) = 9
-            sendStr(1) = Convert.ToByte(temp) + 2
+            sendStr(1) = temp + 2
             sendStr(2) = 0
             sendStr(3) = 0
             sendStr(4) = 0
@@ -768,7 +768,7 @@ Partial Public Class Form1
             ' For example, RadioButton8 with RadioButton11 gives 25, so the frame is 9, 27, 0, 0,
             ' 0, 0.
             sendStr(0) = 9
-            sendStr(1) = Convert.ToByte(temp) + 2
+            sendStr(1) = temp + 2
             sendStr(2) = 0
             sendStr(3) = 0
             sendStr(4) = 0

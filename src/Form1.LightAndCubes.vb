@@ -161,7 +161,7 @@ Partial Public Class Form1
             ' The level goes out offset by 2, so 5 is sent as 7 and 100 as 102. The sum is
             ' computed as Integer and narrowed back to Byte, which holds because the largest value
             ' is 102.
-            sendStr(1) = Convert.ToByte(intensity_level) + 2
+            sendStr(1) = intensity_level + 2
             sendStr(2) = 0
             sendStr(3) = 0
             sendStr(4) = 0
@@ -325,7 +325,7 @@ Partial Public Class Form1
 
 
             sendStr(0) = 9
-            sendStr(1) = Convert.ToByte(intensity_level) + 2
+            sendStr(1) = intensity_level + 2
             sendStr(2) = 0
             sendStr(3) = 0
             sendStr(4) = 0
@@ -376,7 +376,7 @@ Partial Public Class Form1
 
                 ' If no filter is checked, the level stays 0 and the frame carries 2.
                 sendStr(0) = 9
-                sendStr(1) = Convert.ToByte(intensity_level) + 2
+                sendStr(1) = intensity_level + 2
                 sendStr(2) = 0
                 sendStr(3) = 0
                 sendStr(4) = 0
@@ -417,7 +417,7 @@ Partial Public Class Form1
                 End If
 
                 sendStr(0) = 9
-                sendStr(1) = Convert.ToByte(intensity_level) + 2
+                sendStr(1) = intensity_level + 2
                 sendStr(2) = 0
                 sendStr(3) = 0
                 sendStr(4) = 0
@@ -453,7 +453,7 @@ Partial Public Class Form1
                 End If
 
                 sendStr(0) = 9
-                sendStr(1) = Convert.ToByte(intensity_level) + 2
+                sendStr(1) = intensity_level + 2
                 sendStr(2) = 0
                 sendStr(3) = 0
                 sendStr(4) = 0
@@ -491,7 +491,7 @@ Partial Public Class Form1
                 End If
 
                 sendStr(0) = 9
-                sendStr(1) = Convert.ToByte(intensity_level) + 2
+                sendStr(1) = intensity_level + 2
                 sendStr(2) = 0
                 sendStr(3) = 0
                 sendStr(4) = 0
@@ -528,7 +528,7 @@ Partial Public Class Form1
                 End If
 
                 sendStr(0) = 9
-                sendStr(1) = Convert.ToByte(intensity_level) + 2
+                sendStr(1) = intensity_level + 2
                 sendStr(2) = 0
                 sendStr(3) = 0
                 sendStr(4) = 0
@@ -565,7 +565,7 @@ Partial Public Class Form1
                 End If
 
                 sendStr(0) = 9
-                sendStr(1) = Convert.ToByte(intensity_level) + 2
+                sendStr(1) = intensity_level + 2
                 sendStr(2) = 0
                 sendStr(3) = 0
                 sendStr(4) = 0
@@ -601,7 +601,7 @@ Partial Public Class Form1
                 End If
 
                 sendStr(0) = 9
-                sendStr(1) = Convert.ToByte(intensity_level) + 2
+                sendStr(1) = intensity_level + 2
                 sendStr(2) = 0
                 sendStr(3) = 0
                 sendStr(4) = 0
@@ -637,7 +637,7 @@ Partial Public Class Form1
                 End If
 
                 sendStr(0) = 9
-                sendStr(1) = Convert.ToByte(intensity_level) + 2
+                sendStr(1) = intensity_level + 2
                 sendStr(2) = 0
                 sendStr(3) = 0
                 sendStr(4) = 0
@@ -673,7 +673,7 @@ Partial Public Class Form1
                 End If
 
                 sendStr(0) = 9
-                sendStr(1) = Convert.ToByte(intensity_level) + 2
+                sendStr(1) = intensity_level + 2
                 sendStr(2) = 0
                 sendStr(3) = 0
                 sendStr(4) = 0
@@ -713,7 +713,7 @@ Partial Public Class Form1
                 End If
 
                 sendStr(0) = 9
-                sendStr(1) = Convert.ToByte(intensity_level) + 2
+                sendStr(1) = intensity_level + 2
                 sendStr(2) = 0
                 sendStr(3) = 0
                 sendStr(4) = 0

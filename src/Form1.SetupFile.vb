@@ -27,12 +27,12 @@ Partial Public Class Form1
                 ' Names and light offsets are always written in RadioButton1 to RadioButton6
                 ' order, whichever objective is checked. That keeps list entries 6 to 11 and 12 to
                 ' 17 at fixed places for the load.
-                reading_string.Add(Convert.ToString(RadioButton1.Text))
-                reading_string.Add(Convert.ToString(RadioButton2.Text))
-                reading_string.Add(Convert.ToString(RadioButton3.Text))
-                reading_string.Add(Convert.ToString(RadioButton4.Text))
-                reading_string.Add(Convert.ToString(RadioButton5.Text))
-                reading_string.Add(Convert.ToString(RadioButton6.Text))
+                reading_string.Add(RadioButton1.Text)
+                reading_string.Add(RadioButton2.Text)
+                reading_string.Add(RadioButton3.Text)
+                reading_string.Add(RadioButton4.Text)
+                reading_string.Add(RadioButton5.Text)
+                reading_string.Add(RadioButton6.Text)
                 reading_string.Add(Light_offset(0))
                 reading_string.Add(Light_offset(1))
                 reading_string.Add(Light_offset(2))
@@ -46,12 +46,12 @@ Partial Public Class Form1
                 reading_string.Add(5)
                 reading_string.Add(6)
                 reading_string.Add(1)
-                reading_string.Add(Convert.ToString(RadioButton1.Text))
-                reading_string.Add(Convert.ToString(RadioButton2.Text))
-                reading_string.Add(Convert.ToString(RadioButton3.Text))
-                reading_string.Add(Convert.ToString(RadioButton4.Text))
-                reading_string.Add(Convert.ToString(RadioButton5.Text))
-                reading_string.Add(Convert.ToString(RadioButton6.Text))
+                reading_string.Add(RadioButton1.Text)
+                reading_string.Add(RadioButton2.Text)
+                reading_string.Add(RadioButton3.Text)
+                reading_string.Add(RadioButton4.Text)
+                reading_string.Add(RadioButton5.Text)
+                reading_string.Add(RadioButton6.Text)
                 reading_string.Add(Light_offset(0))
                 reading_string.Add(Light_offset(1))
                 reading_string.Add(Light_offset(2))
@@ -65,12 +65,12 @@ Partial Public Class Form1
                 reading_string.Add(6)
                 reading_string.Add(1)
                 reading_string.Add(2)
-                reading_string.Add(Convert.ToString(RadioButton1.Text))
-                reading_string.Add(Convert.ToString(RadioButton2.Text))
-                reading_string.Add(Convert.ToString(RadioButton3.Text))
-                reading_string.Add(Convert.ToString(RadioButton4.Text))
-                reading_string.Add(Convert.ToString(RadioButton5.Text))
-                reading_string.Add(Convert.ToString(RadioButton6.Text))
+                reading_string.Add(RadioButton1.Text)
+                reading_string.Add(RadioButton2.Text)
+                reading_string.Add(RadioButton3.Text)
+                reading_string.Add(RadioButton4.Text)
+                reading_string.Add(RadioButton5.Text)
+                reading_string.Add(RadioButton6.Text)
                 reading_string.Add(Light_offset(0))
                 reading_string.Add(Light_offset(1))
                 reading_string.Add(Light_offset(2))
@@ -84,12 +84,12 @@ Partial Public Class Form1
                 reading_string.Add(1)
                 reading_string.Add(2)
                 reading_string.Add(3)
-                reading_string.Add(Convert.ToString(RadioButton1.Text))
-                reading_string.Add(Convert.ToString(RadioButton2.Text))
-                reading_string.Add(Convert.ToString(RadioButton3.Text))
-                reading_string.Add(Convert.ToString(RadioButton4.Text))
-                reading_string.Add(Convert.ToString(RadioButton5.Text))
-                reading_string.Add(Convert.ToString(RadioButton6.Text))
+                reading_string.Add(RadioButton1.Text)
+                reading_string.Add(RadioButton2.Text)
+                reading_string.Add(RadioButton3.Text)
+                reading_string.Add(RadioButton4.Text)
+                reading_string.Add(RadioButton5.Text)
+                reading_string.Add(RadioButton6.Text)
                 reading_string.Add(Light_offset(0))
                 reading_string.Add(Light_offset(1))
                 reading_string.Add(Light_offset(2))
@@ -103,12 +103,12 @@ Partial Public Class Form1
                 reading_string.Add(2)
                 reading_string.Add(3)
                 reading_string.Add(4)
-                reading_string.Add(Convert.ToString(RadioButton1.Text))
-                reading_string.Add(Convert.ToString(RadioButton2.Text))
-                reading_string.Add(Convert.ToString(RadioButton3.Text))
-                reading_string.Add(Convert.ToString(RadioButton4.Text))
-                reading_string.Add(Convert.ToString(RadioButton5.Text))
-                reading_string.Add(Convert.ToString(RadioButton6.Text))
+                reading_string.Add(RadioButton1.Text)
+                reading_string.Add(RadioButton2.Text)
+                reading_string.Add(RadioButton3.Text)
+                reading_string.Add(RadioButton4.Text)
+                reading_string.Add(RadioButton5.Text)
+                reading_string.Add(RadioButton6.Text)
                 reading_string.Add(Light_offset(0))
                 reading_string.Add(Light_offset(1))
                 reading_string.Add(Light_offset(2))
@@ -122,12 +122,12 @@ Partial Public Class Form1
                 reading_string.Add(3)
                 reading_string.Add(4)
                 reading_string.Add(5)
-                reading_string.Add(Convert.ToString(RadioButton1.Text))
-                reading_string.Add(Convert.ToString(RadioButton2.Text))
-                reading_string.Add(Convert.ToString(RadioButton3.Text))
-                reading_string.Add(Convert.ToString(RadioButton4.Text))
-                reading_string.Add(Convert.ToString(RadioButton5.Text))
-                reading_string.Add(Convert.ToString(RadioButton6.Text))
+                reading_string.Add(RadioButton1.Text)
+                reading_string.Add(RadioButton2.Text)
+                reading_string.Add(RadioButton3.Text)
+                reading_string.Add(RadioButton4.Text)
+                reading_string.Add(RadioButton5.Text)
+                reading_string.Add(RadioButton6.Text)
                 reading_string.Add(Light_offset(0))
                 reading_string.Add(Light_offset(1))
                 reading_string.Add(Light_offset(2))
@@ -144,7 +144,7 @@ Partial Public Class Form1
                 ' Writes exactly 18 lines, the layout the load handler reads back.
                 While i < 18
 
-                    sw.WriteLine(Convert.ToString(reading_string(i)))
+                    sw.WriteLine(reading_string(i))
                     i = i + 1
                 End While
                 sw.Close()
@@ -185,12 +185,12 @@ Partial Public Class Form1
             obj_pos(i) = Convert.ToByte(reading_string(i))
         Next
 
-        obj_names(0) = Convert.ToString(reading_string(6))
-        obj_names(1) = Convert.ToString(reading_string(7))
-        obj_names(2) = Convert.ToString(reading_string(8))
-        obj_names(3) = Convert.ToString(reading_string(9))
-        obj_names(4) = Convert.ToString(reading_string(10))
-        obj_names(5) = Convert.ToString(reading_string(11))
+        obj_names(0) = reading_string(6)
+        obj_names(1) = reading_string(7)
+        obj_names(2) = reading_string(8)
+        obj_names(3) = reading_string(9)
+        obj_names(4) = reading_string(10)
+        obj_names(5) = reading_string(11)
 
         Application.DoEvents()
 
@@ -207,12 +207,12 @@ Partial Public Class Form1
 
         Application.DoEvents()
 
-        RadioButton1.Text = Convert.ToString(obj_names(0))
-        RadioButton2.Text = Convert.ToString(obj_names(1))
-        RadioButton3.Text = Convert.ToString(obj_names(2))
-        RadioButton4.Text = Convert.ToString(obj_names(3))
-        RadioButton5.Text = Convert.ToString(obj_names(4))
-        RadioButton6.Text = Convert.ToString(obj_names(5))
+        RadioButton1.Text = obj_names(0)
+        RadioButton2.Text = obj_names(1)
+        RadioButton3.Text = obj_names(2)
+        RadioButton4.Text = obj_names(3)
+        RadioButton5.Text = obj_names(4)
+        RadioButton6.Text = obj_names(5)
 
         Application.DoEvents()
 
@@ -512,7 +512,7 @@ Partial Public Class Form1
             ' new_Lpos stays 0 when no base radio or no level radio is checked, so the packet then
             ' carries 2. The highest value, RadioButton20 with RadioButton9, is 100 and goes out
             ' as 102.
-            sendStr(1) = Convert.ToByte(new_Lpos) + 2
+            sendStr(1) = new_Lpos + 2
             sendStr(2) = 0
             sendStr(3) = 0
             sendStr(4) = 0
