@@ -28,10 +28,7 @@ Partial Public Class Form1
 
     Private Sub Form1_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Dim Result As MsgBoxResult
-        Dim Result_save As Byte = 0
-        ' Result_save is a local set to 0 just above, so this branch is taken whenever start_close
-        ' is 1, and the ElseIf below is taken only when start_close is 0.
-        If Result_save = 0 And start_close = 1 Then
+        If start_close = 1 Then
             Result = MsgBox("Do you want to save the current configuration?", MsgBoxStyle.YesNo, "Save?")
             Select Case Result
                 Case MsgBoxResult.Yes
@@ -190,7 +187,6 @@ Partial Public Class Form1
                         Next
                         writer.Close()
                     End Using
-                    Result_save = 1
                     Application.DoEvents()
                 Case MsgBoxResult.No
 
@@ -262,10 +258,9 @@ Partial Public Class Form1
                         RadioButton6.Checked = True
                     End If
 
-                    Result_save = 1
                     Application.DoEvents()
             End Select
-        ElseIf Result_save = 1 Or start_close = 0 Then
+        ElseIf start_close = 0 Then
             If comP IsNot Nothing AndAlso comP.IsOpen Then
                 ' The stop frame goes out before the port is closed. The block after this If sends
                 ' the same six bytes.
