@@ -3,8 +3,6 @@ Imports System.IO.Ports
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    'Required by the Windows Form Designer
-
     ''' <summary>
     ''' Works out the level from the checked filter and step, then sends it. CheckedChanged fires
     ''' both when this button gains its check and when it loses it. Nothing here tests

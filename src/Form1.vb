@@ -10,10 +10,6 @@ Partial Public Class Form1
     '/////////////////// DICHIARAZIONI ////////////////////
     Dim comP As SerialPort = Nothing
     Dim ok As Byte
-    ''' <summary>
-    ''' An upper bound of 5 gives six elements, indexes 0 to 5; the other arrays declared with (5)
-    ''' below have the same size.
-    ''' </summary>
     Dim sendStr(5) As Byte
     Dim Data_1 As Byte
     Dim Data_2 As Byte
@@ -28,17 +24,10 @@ Partial Public Class Form1
     Dim sumy_int1 As Integer
     Dim sumy_int2 As Integer
 
-    ''' <summary>
-    ''' These strings start as Nothing, not an empty string, until they are assigned.
-    ''' </summary>
     Dim deltax_str As String
     Dim deltay_str As String
     Dim deltaz_str As String
 
-    ''' <summary>
-    ''' A Byte holds 0 to 255; with the default overflow checking, going past 255 throws
-    ''' OverflowException instead of wrapping to 0.
-    ''' </summary>
     Dim i As Byte 'indice tabelle posizioni
     Dim deltax As Integer 'offset X
     Dim deltay As Integer 'offset Y
@@ -61,23 +50,13 @@ Partial Public Class Form1
     Dim obj5_new As String
     Dim obj6_new As String
     Dim obj_change_ok As Byte
-    ''' <summary>
-    ''' A Char field starts as character code 0 until assigned.
-    ''' </summary>
     Dim ch As Char
     Dim pos_obj As Byte
     Dim obj_pos(5) As String
     Dim obj_names(5) As String
     Dim obj_offset(5) As String
     Dim obj_light(5) As String
-    ''' <summary>
-    ''' Upper bound 3 gives four entries, indexes 0 to 3, two fewer than the six-entry object
-    ''' tables.
-    ''' </summary>
     Dim cube_names(3) As String
-    ''' <summary>
-    ''' Created together with the form, so the list is never Nothing, but it starts with no items.
-    ''' </summary>
     Dim reading_string As New List(Of String)
 
     Dim oldtitle As String
@@ -87,9 +66,6 @@ Partial Public Class Form1
     'Variables & Procedures for Config SETTING
     Dim load_yes As Byte = 0
     Dim flagradio As Byte = 0
-    ''' <summary>
-    ''' A new Byte array is filled with zeros, so every flag reads 0 until something sets it.
-    ''' </summary>
     Dim flag_ZOffSet(5) As Byte
     '//////////////////////////////////////////////////////
     '////// variable to manage the auto-positioning ////////
