@@ -345,7 +345,7 @@ Partial Public Class Form1
     ''' This handler holds the first column of the level table: 5, 25, 25 and 55 for RadioButton7,
     ''' RadioButton8, RadioButton10 and RadioButton9.
     ''' </summary>
-    Private Sub RadioButton11_CheckedChanged_1(sender As Object, e As EventArgs) Handles RadioButton11.CheckedChanged
+    Private Sub RadioButton11_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton11.CheckedChanged
 
         Dim intensity_level As Byte
 
@@ -392,7 +392,7 @@ Partial Public Class Form1
     ''' Second step. Each later step handler sends the RadioButton11 values plus 5 for every step
     ''' beyond the first, so here 10, 30, 30 and 60.
     ''' </summary>
-    Private Sub RadioButton12_CheckedChanged_1(sender As Object, e As EventArgs) Handles RadioButton12.CheckedChanged
+    Private Sub RadioButton12_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton12.CheckedChanged
         Dim intensity_level As Byte
         If flagradio <> 1 Then
         ElseIf RadioButton12.Checked = True Then
@@ -429,7 +429,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub RadioButton13_CheckedChanged_1(sender As Object, e As EventArgs) Handles RadioButton13.CheckedChanged
+    Private Sub RadioButton13_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton13.CheckedChanged
         Dim intensity_level As Byte
         If flagradio <> 1 Then
         ElseIf RadioButton13.Checked = True Then
@@ -466,7 +466,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub RadioButton14_CheckedChanged_1(sender As Object, e As EventArgs) Handles RadioButton14.CheckedChanged
+    Private Sub RadioButton14_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton14.CheckedChanged
         Dim intensity_level As Byte
         If flagradio <> 1 Then
         ElseIf RadioButton14.Checked = True Then
@@ -503,7 +503,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub RadioButton15_CheckedChanged_1(sender As Object, e As EventArgs) Handles RadioButton15.CheckedChanged
+    Private Sub RadioButton15_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton15.CheckedChanged
         Dim intensity_level As Byte
         If flagradio <> 1 Then
         ElseIf RadioButton15.Checked = True Then
@@ -540,7 +540,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub RadioButton16_CheckedChanged_1(sender As Object, e As EventArgs) Handles RadioButton16.CheckedChanged
+    Private Sub RadioButton16_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton16.CheckedChanged
         Dim intensity_level As Byte
         If flagradio <> 1 Then
         ElseIf RadioButton16.Checked = True Then
@@ -577,7 +577,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub RadioButton17_CheckedChanged_1(sender As Object, e As EventArgs) Handles RadioButton17.CheckedChanged
+    Private Sub RadioButton17_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton17.CheckedChanged
         Dim intensity_level As Byte
         If flagradio <> 1 Then
         ElseIf RadioButton17.Checked = True Then
@@ -613,7 +613,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub RadioButton18_CheckedChanged_1(sender As Object, e As EventArgs) Handles RadioButton18.CheckedChanged
+    Private Sub RadioButton18_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton18.CheckedChanged
         Dim intensity_level As Byte
         If flagradio <> 1 Then
         ElseIf RadioButton18.Checked = True Then
@@ -649,7 +649,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub RadioButton19_CheckedChanged_1(sender As Object, e As EventArgs) Handles RadioButton19.CheckedChanged
+    Private Sub RadioButton19_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton19.CheckedChanged
         Dim intensity_level As Byte
         If flagradio <> 1 Then
         ElseIf RadioButton19.Checked = True Then
@@ -689,7 +689,7 @@ Partial Public Class Form1
     ''' Last step, the top of each column. RadioButton9 gives 100, the largest level, which is sent
     ''' as 102.
     ''' </summary>
-    Private Sub RadioButton20_CheckedChanged_1(sender As Object, e As EventArgs) Handles RadioButton20.CheckedChanged
+    Private Sub RadioButton20_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton20.CheckedChanged
         Dim intensity_level As Byte
         If flagradio <> 1 Then
         ElseIf RadioButton20.Checked = True Then
