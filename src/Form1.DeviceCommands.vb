@@ -260,26 +260,9 @@ Partial Public Class Form1
 
                     Application.DoEvents()
             End Select
-        ElseIf start_close = 0 Then
-            If comP IsNot Nothing AndAlso comP.IsOpen Then
-                ' The stop frame goes out before the port is closed. The block after this If sends
-                ' the same six bytes.
-                sendStr(0) = &HA                                       ' ALL CLOSING COMUNICATION
-                sendStr(1) = 2
-                sendStr(2) = 0
-                sendStr(3) = 0
-                sendStr(4) = 0
-                sendStr(5) = 0
-                ' Exactly six bytes of sendStr are sent, so sendStr must hold at least six
-                ' entries.
-                comP.Write(sendStr, 0, 6)   'STOP ALL
-                'CLOSE SERIAL CONNECTION
-                comP.Close()
-            End If
         End If
-        ' Runs after either branch above. When the ElseIf branch has already closed the port,
-        ' IsOpen is false and the stop frame is not sent a second time. After the save or restore
-        ' prompt, this is where the port gets its stop frame and is closed.
+        ' Runs after the save or restore prompt, and without it before a setup was chosen: the port
+        ' gets its stop frame and is closed, unless it was never opened or is already closed.
         If comP IsNot Nothing AndAlso comP.IsOpen Then
             sendStr(0) = &HA                                       ' ALL CLOSING COMUNICATION
             sendStr(1) = 2
